@@ -30,7 +30,7 @@ Public Class frmBlackList
     Private Sub btnXGoToFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXGoToFolder.Click
         Try
             ' Index 0 relies on this button being enabled only while a row is selected.
-            Process.Start("explorer.exe ", ("/select,""" & Me.livImageFile.SelectedItems(0).SubItems(1).Text))
+            Process.Start("explorer.exe", ("/select,""" & Me.livImageFile.SelectedItems(0).SubItems(1).Text & """"))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
