@@ -76,12 +76,13 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuBlackList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBlackList.Click
+        ' Modeless: its buttons carry DialogResult Cancel, which would close a dialog.
         Dim frm As New frmBlackList
-        frm.ShowDialog()
+        frm.Show()
     End Sub
 
     Private Sub mnuCancelDisable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCancelDisable.Click
         Dim frm As New frmCancelDisable
-        frm.ShowDialog()
+        frm.Show()
     End Sub
 End Class

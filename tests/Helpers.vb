@@ -37,6 +37,17 @@ Friend Module Helpers
         Return started
     End Function
 
+    ''' <summary>
+    ''' Leaves only item checked, ticking it again as a user would: Mono raises no ItemChecked for
+    ''' the rows that the forms add checked, so their buttons wait for a tick.
+    ''' </summary>
+    Sub UncheckAllBut(ByVal list As ListView, ByVal item As ListViewItem)
+        For Each other As ListViewItem In list.Items
+            other.Checked = False
+        Next
+        item.Checked = True
+    End Sub
+
     Function FindNode(ByVal nodes As TreeListNodes, ByVal pid As Integer) As TreeListNode
         For Each node As TreeListNode In nodes
             If node.GetValue(1) = pid.ToString() Then Return node
@@ -45,4 +56,50 @@ Friend Module Helpers
         Next
         Return Nothing
     End Function
+End Module
+
+Friend Module Stubs
+    Public ReadOnly StubsFolder As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs"))
+
+    ''' <summary>
+    ''' Points the stand-in scripts at a new log and puts them on PATH; returns the log's path.
+    ''' </summary>
+    Function UseStubLog() As String
+        Dim log As String = Path.GetTempFileName()
+        File.Delete(log)
+        Environment.SetEnvironmentVariable("STUB_ARGS_LOG", log)
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(StubsFolder) Then
+            Environment.SetEnvironmentVariable("PATH", StubsFolder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        Return log
+    End Function
+
+    ''' <summary>
+    ''' The line a stand-in wrote, waiting up to five seconds for it.
+    ''' </summary>
+    Function ReadStubLog(ByVal log As String) As String
+        For i As Integer = 1 To 50
+            If File.Exists(log) AndAlso File.ReadAllText(log) <> "" Then Return File.ReadAllText(log).Trim()
+            Threading.Thread.Sleep(100)
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Writes a service table with these tab-separated rows and names it in PM_SERVICE_TABLE.
+    ''' </summary>
+    Function WriteServiceTable(ParamArray rows As String()) As String
+        Dim table As String = Path.GetTempFileName()
+        File.WriteAllLines(table, rows)
+        Environment.SetEnvironmentVariable("PM_SERVICE_TABLE", table)
+        Return table
+    End Function
+
+    Sub Run(ByVal program As String, ByVal arguments As String, ByVal folder As String)
+        Using started As Process = Process.Start(New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .WorkingDirectory = folder, .RedirectStandardError = True})
+            started.StandardError.ReadToEnd()
+            started.WaitForExit()
+            If started.ExitCode <> 0 Then Throw New Exception(program & " " & arguments & " failed")
+        End Using
+    End Sub
 End Module
