@@ -7,6 +7,9 @@ Imports DevExpress.XtraTreeList.Nodes
 ''' starts the processes that it lists.
 ''' </summary>
 Friend Module Helpers
+    Public Const Uninstall As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall"
+    Public Const Ifeo As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options"
+
     ''' <summary>
     ''' Runs action, closing every modal form it opens with answer; returns the captions seen.
     ''' </summary>
@@ -46,6 +49,17 @@ Friend Module Helpers
             other.Checked = False
         Next
         item.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' Lets the forms' timers run until condition holds, for five seconds at most.
+    ''' </summary>
+    Sub WaitFor(ByVal condition As Func(Of Boolean))
+        For i As Integer = 1 To 50
+            If condition() Then Exit For
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+        Next
     End Sub
 
     Function FindNode(ByVal nodes As TreeListNodes, ByVal pid As Integer) As TreeListNode
@@ -93,6 +107,22 @@ Friend Module Stubs
         File.WriteAllLines(table, rows)
         Environment.SetEnvironmentVariable("PM_SERVICE_TABLE", table)
         Return table
+    End Function
+
+    Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+    End Function
+
+    ''' <summary>
+    ''' A copy of the program signed with a throw-away self-signed certificate of this subject,
+    ''' beside the unsigned copy "unsigned.exe"; returns the signed file's path.
+    ''' </summary>
+    Function SignedCopy(ByVal subject As String) As String
+        Dim folder As String = NewFolder()
+        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -days 2 -subj """ & subject & """ -keyout key.pem -out cert.pem", folder)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProcessManager.exe"), Path.Combine(folder, "unsigned.exe"))
+        Run("osslsigncode", "sign -certs cert.pem -key key.pem -in unsigned.exe -out signed.exe", folder)
+        Return Path.Combine(folder, "signed.exe")
     End Function
 
     Sub Run(ByVal program As String, ByVal arguments As String, ByVal folder As String)

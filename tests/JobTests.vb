@@ -5,9 +5,6 @@ Imports Microsoft.Win32
 ''' One test a job of shared/JOBS.md, through frmMain and the forms as the program joins them.
 ''' </summary>
 Public Class JobTests
-    Const Uninstall As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall"
-    Const Ifeo As String = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options"
-
     <Fact>
     Sub Job1_ProcessTree_ListsAChildUnderItsParent()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
@@ -140,11 +137,7 @@ Public Class JobTests
         End Using
         Using frm As New frmCancelDisable
             frm.Show()
-            For i As Integer = 1 To 50
-                If frm.livImageFile.Items.Count > 0 Then Exit For
-                Application.DoEvents()
-                Threading.Thread.Sleep(100)
-            Next
+            WaitFor(Function() frm.livImageFile.Items.Count > 0)
             Dim item As ListViewItem = frm.livImageFile.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "pmblocked.exe")
             item.Selected = True
             frm.btnGoToFolder.PerformClick()
@@ -157,17 +150,14 @@ Public Class JobTests
 
     <Fact>
     Sub Job10_Signer_IsTheCommonNameOfTheEmbeddedSignature()
-        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        Run("openssl", "req -x509 -newkey rsa:2048 -nodes -days 2 -subj ""/CN=PM Test Signer/O=PM Test"" -keyout key.pem -out cert.pem", folder)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProcessManager.exe"), Path.Combine(folder, "unsigned.exe"))
-        Run("osslsigncode", "sign -certs cert.pem -key key.pem -in unsigned.exe -out signed.exe", folder)
-        Assert.Equal("PM Test Signer", clsSigner.GetSigner(Path.Combine(folder, "signed.exe")))
-        Assert.Equal("", clsSigner.GetSigner(Path.Combine(folder, "unsigned.exe")))
+        Dim signed As String = SignedCopy("/CN=PM Test Signer/O=PM Test")
+        Assert.Equal("PM Test Signer", clsSigner.GetSigner(signed))
+        Assert.Equal("", clsSigner.GetSigner(Path.Combine(Path.GetDirectoryName(signed), "unsigned.exe")))
     End Sub
 
     <Fact>
     Sub Job11_Rundll32Row_ShowsTheHostedDllFoundInPath()
-        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim folder As String = NewFolder()
         File.WriteAllText(Path.Combine(folder, "pmtest.dll"), "")
         Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", folder & ";" & oldPath)
