@@ -38,9 +38,8 @@ Public Class UserControl1
         Try
             Dim aProcess As New Process
             aProcess.StartInfo.FileName = Application.StartupPath & "\ServiceManager.exe"
-            ' A selected service named Spooler gives the argument /"Spooler"; quotes in the name are
-            ' stripped so that it stays one argument.
-            aProcess.StartInfo.Arguments = ("/" & Chr(34) & Me.livSerivces.SelectedItems(0).Text.Replace(Chr(34), "") & Chr(34))
+            ' A selected service named Spooler gives the argument /"Spooler".
+            aProcess.StartInfo.Arguments = ("/" & Chr(34) & Me.livSerivces.SelectedItems(0).Text & Chr(34))
             aProcess.Start()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
