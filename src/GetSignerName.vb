@@ -34,6 +34,19 @@ Friend NotInheritable Class WinTrust
         dwFlags As Integer) As Boolean
     End Function
 
+    <DllImport("Wintrust.dll", EntryPoint:="CryptCATAdminReleaseCatalogContext")>
+    Public Shared Function CryptCATAdminReleaseCatalogContext(
+        context As IntPtr,
+        catalogContext As IntPtr,
+        dwFlags As Integer) As Boolean
+    End Function
+
+    <DllImport("Wintrust.dll", EntryPoint:="CryptCATAdminReleaseContext")>
+    Public Shared Function CryptCATAdminReleaseContext(
+        context As IntPtr,
+        dwFlags As Integer) As Boolean
+    End Function
+
     <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)>
     Public Structure CATALOG_INFO
         Public cbStruct As UInteger
@@ -54,36 +67,45 @@ Public NotInheritable Class GetSignerName
             If Not WinTrust.CryptCATAdminAcquireContext(context, 0, 0) Then
                 Return String.Empty
             End If
+            Dim catalogContext As IntPtr = IntPtr.Zero
 
-            Using fileStream = New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read)
-                ' The raw handle is valid only while fileStream is open, so every call that uses
-                ' it stays inside this Using block.
-                Dim fileHandle As IntPtr = fileStream.SafeFileHandle.DangerousGetHandle()
-                Dim hash(255) As Byte
-                ' hashSize goes in as the buffer capacity (256) and comes back as the number of
-                ' bytes actually written; only that count is passed on.
-                Dim hashSize As Integer = hash.Length
-                If Not WinTrust.CryptCATAdminCalcHashFromFileHandle(fileHandle, hashSize, hash, 0) Then
-                    Return String.Empty
-                End If
+            ' Both contexts are released on every way out, the early returns included.
+            Try
+                Using fileStream = New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read)
+                    ' The raw handle is valid only while fileStream is open, so every call that uses
+                    ' it stays inside this Using block.
+                    Dim fileHandle As IntPtr = fileStream.SafeFileHandle.DangerousGetHandle()
+                    Dim hash(255) As Byte
+                    ' hashSize goes in as the buffer capacity (256) and comes back as the number of
+                    ' bytes actually written; only that count is passed on.
+                    Dim hashSize As Integer = hash.Length
+                    If Not WinTrust.CryptCATAdminCalcHashFromFileHandle(fileHandle, hashSize, hash, 0) Then
+                        Return String.Empty
+                    End If
 
-                Dim prevContext As IntPtr = IntPtr.Zero
-                ' A zero prevContext starts the enumeration, and only the first catalog that
-                ' contains the hash is used.
-                Dim catalogContext As IntPtr = WinTrust.CryptCATAdminEnumCatalogFromHash(context, hash, hashSize, 0, prevContext)
-                If catalogContext = IntPtr.Zero Then
-                    Return String.Empty
-                End If
+                    Dim prevContext As IntPtr = IntPtr.Zero
+                    ' A zero prevContext starts the enumeration, and only the first catalog that
+                    ' contains the hash is used.
+                    catalogContext = WinTrust.CryptCATAdminEnumCatalogFromHash(context, hash, hashSize, 0, prevContext)
+                    If catalogContext = IntPtr.Zero Then
+                        Return String.Empty
+                    End If
 
-                Dim catalogInfo As New WinTrust.CATALOG_INFO()
-                If Not WinTrust.CryptCATCatalogInfoFromContext(catalogContext, catalogInfo, 0) Then
-                    Return String.Empty
-                End If
+                    Dim catalogInfo As New WinTrust.CATALOG_INFO()
+                    ' The API rejects the structure unless cbStruct holds its size.
+                    catalogInfo.cbStruct = CUInt(Marshal.SizeOf(catalogInfo))
+                    If Not WinTrust.CryptCATCatalogInfoFromContext(catalogContext, catalogInfo, 0) Then
+                        Return String.Empty
+                    End If
 
-                ' The catalog file carries its own signature, so its signer stands in for the
-                ' file's publisher.
-                Return GetSignerFromCertificate(catalogInfo.wszCatalogFile)
-            End Using
+                    ' The catalog file carries its own signature, so its signer stands in for the
+                    ' file's publisher.
+                    Return GetSignerFromCertificate(catalogInfo.wszCatalogFile)
+                End Using
+            Finally
+                If catalogContext <> IntPtr.Zero Then WinTrust.CryptCATAdminReleaseCatalogContext(context, catalogContext, 0)
+                WinTrust.CryptCATAdminReleaseContext(context, 0)
+            End Try
         Catch ex As Exception
             Return String.Empty
         End Try
@@ -107,9 +129,10 @@ Public NotInheritable Class GetSignerName
 
                 If subjectName.Contains("CN=") Then
                     ' The value starts three characters after "CN=" and runs to the next comma or
-                    ' the end. Example: "CN=AB, O=C" gives start 3, end 5, name "AB".
+                    ' the end. Example: "CN=AB, O=C" gives start 3, end 5, name "AB". A quoted
+                    ' value runs to the first comma after its closing quote.
                     Dim startIndex As Integer = subjectName.IndexOf("CN=") + 3
-                    Dim endIndex As Integer = subjectName.IndexOf(",", startIndex)
+                    Dim endIndex As Integer = subjectName.IndexOf(",", If(subjectName.IndexOf("""", startIndex) = startIndex, subjectName.IndexOf("""", startIndex + 1), startIndex))
 
                     If endIndex = -1 Then
                         endIndex = subjectName.Length

@@ -8,10 +8,11 @@ Module Services
     ''' </summary>
     Function GetServiceByID(ByVal PID As String) As ArrayList
         Dim objService As ManagementClass = New ManagementClass("Win32_Service")
+        Dim objInstances As ManagementObjectCollection = objService.GetInstances()
         Dim objinstance As ManagementObject
         Dim strDescription, strDisplayName As String
         Dim arr As ArrayList = New ArrayList
-        For Each objinstance In objService.GetInstances()
+        For Each objinstance In objInstances
             If PID = objinstance("ProcessId").ToString Then
                 strDisplayName = ""
                 Try
@@ -32,6 +33,8 @@ Module Services
                 End If
             End If
         Next
+        objInstances.Dispose()
+        objService.Dispose()
         Return arr
     End Function
     Function StopService(ByVal DisplayName As String) As Boolean
@@ -52,6 +55,8 @@ Module Services
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return False
+        Finally
+            objService.Dispose()
         End Try
 
 

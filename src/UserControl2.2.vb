@@ -12,6 +12,7 @@ Public Class UserControl2
                 proc.StartInfo.FileName = Application.StartupPath & "\StartupManager.exe"
                 proc.StartInfo.Arguments = "/""" & CommandLine & """"
                 proc.Start()
+                proc.Dispose()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try

@@ -15,6 +15,7 @@ Public Class UserControl2
                 aProcess.StartInfo.FileName = Application.StartupPath & "\StartupManager.exe"
                 aProcess.StartInfo.Arguments = ("/" & Chr(34) & strCMD & Chr(34))
                 aProcess.Start()
+                aProcess.Dispose()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try

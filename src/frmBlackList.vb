@@ -5,26 +5,29 @@ Public Class frmBlackList
         Me.TopMost = ApplicationOptions.TopMostFlag
         Dim arrSubItems(1) As String
         Dim lvwItem As System.Windows.Forms.ListViewItem
-        Dim regKey As Microsoft.Win32.RegistryKey
+        Dim regKey, subKey As Microsoft.Win32.RegistryKey
         Dim keyName, strApp As String
         ' The handle is opened read-only; deletion goes through separate calls on the full path.
         regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall")
         For Each keyName In regKey.GetSubKeyNames()
-            strApp = CType(regKey.OpenSubKey(keyName).GetValue("DisplayName", ""), String)
+            subKey = regKey.OpenSubKey(keyName)
+            strApp = CType(subKey.GetValue("DisplayName", ""), String)
             ' Only entries with a non-empty DisplayName are listed, and the multitargeting pack is
             ' skipped whatever its letter case.
             If strApp.ToLower() <> "microsoft .net framework 4 multitargeting pack" AndAlso strApp <> "" Then
                 ' Column 0 holds the subkey name, not the display name, because removal builds the
                 ' registry path from item.Text.
                 arrSubItems(0) = keyName
-                arrSubItems(1) = CType(regKey.OpenSubKey(keyName).GetValue("InstallLocation", ""), String)
+                arrSubItems(1) = CType(subKey.GetValue("InstallLocation", ""), String)
                 lvwItem = New System.Windows.Forms.ListViewItem(arrSubItems)
-                ' Every row starts ticked, so Remove acts on all listed entries unless the user
-                ' unticks them.
-                lvwItem.Checked = True
+                ' Every row starts unticked, so Remove acts only on the entries that the user
+                ' ticks.
+                lvwItem.Checked = False
                 Me.livImageFile.Items.Add(lvwItem)
             End If
-        Next 
+            subKey.Close()
+        Next
+        regKey.Close()
     End Sub
 
     Private Sub btnXGoToFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXGoToFolder.Click
@@ -47,11 +50,12 @@ Public Class frmBlackList
         If MessageBox.Show("Удалить выбранное приложение из черного списка?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
             For Each item As System.Windows.Forms.ListViewItem In Me.livImageFile.CheckedItems
                 Try
-                    ' This removes the key with all its subkeys; a failure here still lets the
-                    ' next attempt and the row removal run.
+                    ' This removes the key with all its subkeys; on a failure the error is shown
+                    ' and the row stays.
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\" & item.Text)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Continue For
                 End Try
                 Try
                     ' After a successful tree delete the key is gone, so this call throws and the
@@ -60,7 +64,6 @@ Public Class frmBlackList
                 Catch ex As Exception
 
                 End Try
-                ' The row is removed whether or not either delete succeeded.
                 item.Remove()
             Next
             ' Called directly to refresh the Remove button; the handler reads neither argument.

@@ -16,21 +16,24 @@ Public Class frmCancelDisable
         Timer1.Dispose()
         Dim lvwitem As ListViewItem
         Dim temp(1) As String
-        Dim regkey As RegistryKey
+        Dim regkey, subkey As RegistryKey
         regkey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options")
         Dim strDebugger As String, strSubKey As String
         For Each strSubKey In regkey.GetSubKeyNames
-            strDebugger = CType(regkey.OpenSubKey(strSubKey).GetValue("Debugger", ""), String)
+            subkey = regkey.OpenSubKey(strSubKey)
+            strDebugger = CType(subkey.GetValue("Debugger", ""), String)
             ' Subkeys with no Debugger value, or with "ntsd -d" in any letter case, are not
             ' listed.
             If strDebugger.ToLower <> "ntsd -d" And strDebugger <> "" Then
                 temp(0) = strSubKey
-                temp(1) = CType(regkey.OpenSubKey(strSubKey).GetValue("FilePath", ""), String)
+                temp(1) = CType(subkey.GetValue("FilePath", ""), String)
                 lvwitem = New ListViewItem(temp)
                 lvwitem.Checked = True
                 livImageFile.Items.Add(lvwitem)
             End If
+            subkey.Close()
         Next
+        regkey.Close()
     End Sub
 
     Private Sub btnGoToFolder_Click(sender As Object, e As EventArgs) Handles btnGoToFolder.Click
@@ -58,10 +61,11 @@ Public Class frmCancelDisable
                 Try
                     Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options\" & lvwitem.Text)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "信息", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Continue For
                 End Try
-                ' This second delete attempt runs even if the tree delete failed; errors are
-                ' ignored so one entry cannot stop the rest.
+                ' This second delete attempt runs only after the tree delete succeeded; its
+                ' missing-key error is ignored.
                 Try
 
                     Registry.LocalMachine.DeleteSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options\" & lvwitem.Text)

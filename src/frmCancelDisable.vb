@@ -15,25 +15,28 @@ Public Class frmCancelDisable
         Dim itemS(1) As String
         Dim itemM As ListViewItem
 
-        Dim rSHKEY As Microsoft.Win32.RegistryKey
+        Dim rSHKEY, rSubKey As Microsoft.Win32.RegistryKey
         rSHKEY = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options")
         Dim sDebugger As String
         Dim sImgFile As String
         For Each sImgFile In rSHKEY.GetSubKeyNames
             'Debugger는 ntsd -d 로 이루어져 있다. FilePath는 실행파일위의 경로로 이루어져 있다.
-            sDebugger = CType(rSHKEY.OpenSubKey(sImgFile).GetValue("Debugger", ""), String)
+            rSubKey = rSHKEY.OpenSubKey(sImgFile)
+            sDebugger = CType(rSubKey.GetValue("Debugger", ""), String)
             ' Keys with no Debugger value (the "" default) are skipped, as are keys whose value is
             ' "ntsd -d" in any letter case, so "NTSD -d" is skipped too.
             If Not sDebugger.ToLower = "ntsd -d" AndAlso Not sDebugger = "" Then
                 'Sub Key의 이름(File Name), Debugger Value , FilePath Value 가 logged된 것이기 때문에, 이런 경우를 제외시킨다.
                 itemS(0) = sImgFile
                 ' A key without FilePath gives an empty second column.
-                itemS(1) = CType(rSHKEY.OpenSubKey(sImgFile).GetValue("FilePath", ""), String)
+                itemS(1) = CType(rSubKey.GetValue("FilePath", ""), String)
                 itemM = New ListViewItem(itemS)
                 itemM.Checked = True
                 livImageFile.Items.Add(itemM)
             End If
+            rSubKey.Close()
         Next
+        rSHKEY.Close()
     End Sub
 
     Private Sub btnGoToFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGoToFolder.Click
@@ -57,17 +60,18 @@ Public Class frmCancelDisable
         If System.Windows.Forms.MessageBox.Show("Are you sure cancel preventing from running checked processes?", "Confirm Cancelling", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             For Each objItem As ListViewItem In livImageFile.CheckedItems
                 Try
-                    ' Errors such as a missing key or lacking rights are ignored.
+                    ' Errors such as a missing key or lacking rights are shown, and the row stays.
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options\" & objItem.Text)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Continue For
                 End Try
                 Try
-                    ' This runs even after a successful tree delete; the missing-key error it then
+                    ' This runs only after a successful tree delete; the missing-key error it then
                     ' raises is ignored.
                     Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Image File Execution Options\" & objItem.Text)
                 Catch ex As Exception
                 End Try
-                ' The row is removed whether or not either delete succeeded.
                 objItem.Remove()
             Next
             ' The handler ignores its arguments, so it is called with Nothing to update the button

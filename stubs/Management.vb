@@ -30,9 +30,15 @@ Namespace System.Management
 
     Public Class ManagementObjectCollection
         Inherits List(Of ManagementObject)
+        Implements IDisposable
+
+        ' The rows hold nothing native, so there is nothing to release.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementClass
+        Inherits ComponentModel.Component
         Private ReadOnly className As String
 
         Public Sub New(ByVal path As String)

@@ -11,6 +11,7 @@ Namespace System.ServiceProcess
     End Enum
 
     Public Class ServiceController
+        Inherits ComponentModel.Component
         Private ReadOnly serviceName As String
 
         ''' <summary>

@@ -109,23 +109,27 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job8_BlackList_GoesToTheFolderAndRemovesTheCheckedEntry()
+    Sub Job8_BlackList_GoesToTheFolderAndRemovesOnlyTheTickedEntry()
         Dim log As String = UseStubLog()
-        Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(Uninstall & "\pmtest")
-            key.SetValue("DisplayName", "PM Test")
-            key.SetValue("InstallLocation", "/tmp/pmtest")
-        End Using
+        For Each name As String In {"pmtest", "pmkeep"}
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(Uninstall & "\" & name)
+                key.SetValue("DisplayName", "PM Test")
+                key.SetValue("InstallLocation", "/tmp/" & name)
+            End Using
+        Next
         Using frm As New frmBlackList
             frm.Show()
             Dim item As ListViewItem = frm.livImageFile.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "pmtest")
             item.Selected = True
             frm.btnXGoToFolder.PerformClick()
             Assert.Equal("explorer.exe /select,/tmp/pmtest", ReadStubLog(log))
-            UncheckAllBut(frm.livImageFile, item)
+            item.Checked = True
             Answering(DialogResult.Yes, AddressOf frm.btnXRemove.PerformClick)
             Assert.Equal(0, frm.livImageFile.Items.Cast(Of ListViewItem).Count(Function(i) i.Text = "pmtest"))
         End Using
         Assert.Null(Registry.LocalMachine.OpenSubKey(Uninstall & "\pmtest"))
+        Assert.NotNull(Registry.LocalMachine.OpenSubKey(Uninstall & "\pmkeep"))
+        Registry.LocalMachine.DeleteSubKeyTree(Uninstall & "\pmkeep")
     End Sub
 
     <Fact>

@@ -129,6 +129,45 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Sub BlackListAndPreventedProcesses_ShowTheErrorAndKeepTheRow_WhenTheDeleteIsRefused()
+        Dim keys As String() = {Uninstall & "\pmlocked", Ifeo & "\pmlocked.exe"}
+        For Each name As String In keys
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(name)
+                key.SetValue("DisplayName", "PM Locked")
+                key.SetValue("Debugger", "/bin/false")
+            End Using
+        Next
+        Try
+            ' An immutable key folder makes Mono's registry refuse the delete, as missing rights do.
+            Lock(keys, "+i")
+            Using blackList As New frmBlackList, prevented As New frmCancelDisable
+                blackList.Show()
+                prevented.Show()
+                WaitFor(Function() prevented.livImageFile.Items.Count > 0)
+                Dim removeRefused As Action(Of ListView, Button, String, String) =
+                    Sub(list, button, name, caption)
+                        UncheckAllBut(list, list.Items.Cast(Of ListViewItem).Single(Function(item) item.Text = name))
+                        Assert.Contains(caption, Answering(DialogResult.Yes, AddressOf button.PerformClick))
+                        Assert.Single(list.CheckedItems)
+                    End Sub
+                removeRefused(blackList.livImageFile, blackList.btnXRemove, "pmlocked", "Ошибка")
+                removeRefused(prevented.livImageFile, prevented.btnOK, "pmlocked.exe", "Information")
+            End Using
+        Finally
+            Lock(keys, "-i")
+            For Each name As String In keys
+                Registry.LocalMachine.DeleteSubKeyTree(name, False)
+            Next
+        End Try
+    End Sub
+
+    Private Sub Lock(ByVal keys As String(), ByVal flag As String)
+        For Each key As String In keys
+            Run("chattr", flag & " """ & "/etc/mono/registry/LocalMachine/" & key.ToLower().Replace("\", "/") & """", "/")
+        Next
+    End Sub
+
+    <Fact>
     Sub FindStartup_SaysAnEmptyCommandLineIsMissing_AndStripsQuotesFromAnother()
         Dim log As String = UseStubLog()
         Using frm As New Form, control As New UserControl2
