@@ -13,7 +13,6 @@ Module GetAllProcesses
     ''' </summary>
     Public Sub GetAllProcess(ByVal TreeListName As DevExpress.XtraTreeList.TreeList, ByVal ImageListName As ImageList)
         Dim moItem As ManagementObject
-        Dim arrProcess() As Process = Process.GetProcesses
         Dim moClass As ManagementClass = New ManagementClass("Win32_Process")
         Dim regExpression, strExe As String
 
@@ -52,7 +51,7 @@ Module GetAllProcesses
             Try
                 ' Bytes are turned into KB, and CInt rounds halves to even. For example, 1536
                 ' bytes gives 2 and 2560 bytes also gives 2.
-                items(4) = CInt(CDbl(moItem("WorkingSetSize").ToString / 1024))
+                items(4) = CInt(moItem("WorkingSetSize").ToString / 1024)
             Catch ex As Exception
 
             End Try
@@ -132,7 +131,7 @@ Module GetAllProcesses
 
         TreeListName.ExpandAll()
     End Sub
-    Private Dim1 As String
+    Private LastAttachedPID As String
 
     ''' <summary>
     ''' Searches the tree depth-first for a node whose column 1 equals mParentKey and appends the
@@ -142,14 +141,14 @@ Module GetAllProcesses
         For Each objTLNChild As DevExpress.XtraTreeList.Nodes.TreeListNode In objTLN
             If objTLNChild.GetValue(1) = mParentKey Then
                 objTLNChild.TreeList.AppendNode(items, objTLNChild.Id, mIconIndex, mIconIndex, mIconIndex)
-                Dim1 = items(1)
+                LastAttachedPID = items(1)
                 Exit For
             Else
                 AddChildNodes(objTLNChild.Nodes, mParentKey, items, mIconIndex)
             End If
 
         Next
-        Return Dim1
+        Return LastAttachedPID
     End Function
 #End Region
 #Region "处理函数"
