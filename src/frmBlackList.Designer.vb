@@ -22,7 +22,7 @@ Partial Class frmBlackList
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.livImageFile = New System.Windows.Forms.ListView()
+        Me.lvwBlackList = New System.Windows.Forms.ListView()
         Me.CHImageFileName = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.CHFilePath = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.btnXGoToFolder = New DevComponents.DotNetBar.ButtonX()
@@ -30,20 +30,20 @@ Partial Class frmBlackList
         Me.btnXCancel = New DevComponents.DotNetBar.ButtonX()
         Me.SuspendLayout()
         '
-        'livImageFile
+        'lvwBlackList
         '
-        Me.livImageFile.CheckBoxes = True
-        Me.livImageFile.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.CHImageFileName, Me.CHFilePath})
-        Me.livImageFile.Dock = System.Windows.Forms.DockStyle.Top
-        Me.livImageFile.FullRowSelect = True
-        Me.livImageFile.Location = New System.Drawing.Point(0, 0)
-        Me.livImageFile.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
-        Me.livImageFile.MultiSelect = False
-        Me.livImageFile.Name = "lvwBlackList"
-        Me.livImageFile.Size = New System.Drawing.Size(481, 272)
-        Me.livImageFile.TabIndex = 53
-        Me.livImageFile.UseCompatibleStateImageBehavior = False
-        Me.livImageFile.View = System.Windows.Forms.View.Details
+        Me.lvwBlackList.CheckBoxes = True
+        Me.lvwBlackList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.CHImageFileName, Me.CHFilePath})
+        Me.lvwBlackList.Dock = System.Windows.Forms.DockStyle.Top
+        Me.lvwBlackList.FullRowSelect = True
+        Me.lvwBlackList.Location = New System.Drawing.Point(0, 0)
+        Me.lvwBlackList.Margin = New System.Windows.Forms.Padding(3, 5, 3, 5)
+        Me.lvwBlackList.MultiSelect = False
+        Me.lvwBlackList.Name = "lvwBlackList"
+        Me.lvwBlackList.Size = New System.Drawing.Size(481, 272)
+        Me.lvwBlackList.TabIndex = 53
+        Me.lvwBlackList.UseCompatibleStateImageBehavior = False
+        Me.lvwBlackList.View = System.Windows.Forms.View.Details
         '
         'CHImageFileName
         '
@@ -103,7 +103,7 @@ Partial Class frmBlackList
         Me.Controls.Add(Me.btnXGoToFolder)
         Me.Controls.Add(Me.btnXRemove)
         Me.Controls.Add(Me.btnXCancel)
-        Me.Controls.Add(Me.livImageFile)
+        Me.Controls.Add(Me.lvwBlackList)
         Me.Font = New System.Drawing.Font("Microsoft PhagsPa", 9.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
@@ -115,7 +115,7 @@ Partial Class frmBlackList
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents livImageFile As System.Windows.Forms.ListView
+    Friend WithEvents lvwBlackList As System.Windows.Forms.ListView
     Friend WithEvents CHImageFileName As System.Windows.Forms.ColumnHeader
     Friend WithEvents CHFilePath As System.Windows.Forms.ColumnHeader
     Friend WithEvents btnXGoToFolder As DevComponents.DotNetBar.ButtonX

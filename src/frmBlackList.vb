@@ -23,7 +23,7 @@ Public Class frmBlackList
                 ' Every row starts unticked, so Remove acts only on the entries that the user
                 ' ticks.
                 lvwItem.Checked = False
-                Me.livImageFile.Items.Add(lvwItem)
+                Me.lvwBlackList.Items.Add(lvwItem)
             End If
             subKey.Close()
         Next
@@ -33,13 +33,13 @@ Public Class frmBlackList
     Private Sub btnXGoToFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXGoToFolder.Click
         Try
             ' Index 0 relies on this button being enabled only while a row is selected.
-            Process.Start("explorer.exe", ("/select,""" & Me.livImageFile.SelectedItems(0).SubItems(1).Text & """"))
+            Process.Start("explorer.exe", ("/select,""" & Me.lvwBlackList.SelectedItems(0).SubItems(1).Text & """"))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Ошибка", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
-    Private Sub lvwBlackList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles livImageFile.SelectedIndexChanged
-        If livImageFile.SelectedItems.Count > 0 Then
+    Private Sub lvwBlackList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvwBlackList.SelectedIndexChanged
+        If lvwBlackList.SelectedItems.Count > 0 Then
             Me.btnXGoToFolder.Enabled = True
         Else
             Me.btnXGoToFolder.Enabled = False
@@ -48,7 +48,7 @@ Public Class frmBlackList
 
     Private Sub btnXRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXRemove.Click
         If MessageBox.Show("Удалить выбранное приложение из черного списка?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
-            For Each item As System.Windows.Forms.ListViewItem In Me.livImageFile.CheckedItems
+            For Each item As System.Windows.Forms.ListViewItem In Me.lvwBlackList.CheckedItems
                 Try
                     ' This removes the key with all its subkeys; on a failure the error is shown
                     ' and the row stays.
@@ -71,8 +71,8 @@ Public Class frmBlackList
         End If
     End Sub
 
-    Private Sub lvwBlackList_ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles livImageFile.ItemChecked
-        If livImageFile.CheckedItems.Count > 0 Then
+    Private Sub lvwBlackList_ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvwBlackList.ItemChecked
+        If lvwBlackList.CheckedItems.Count > 0 Then
             Me.btnXRemove.Enabled = True
         Else
             Me.btnXRemove.Enabled = False

@@ -119,13 +119,13 @@ Public Class JobTests
         Next
         Using frm As New frmBlackList
             frm.Show()
-            Dim item As ListViewItem = frm.livImageFile.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "pmtest")
+            Dim item As ListViewItem = frm.lvwBlackList.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "pmtest")
             item.Selected = True
             frm.btnXGoToFolder.PerformClick()
             Assert.Equal("explorer.exe /select,/tmp/pmtest", ReadStubLog(log))
             item.Checked = True
             Answering(DialogResult.Yes, AddressOf frm.btnXRemove.PerformClick)
-            Assert.Equal(0, frm.livImageFile.Items.Cast(Of ListViewItem).Count(Function(i) i.Text = "pmtest"))
+            Assert.Equal(0, frm.lvwBlackList.Items.Cast(Of ListViewItem).Count(Function(i) i.Text = "pmtest"))
         End Using
         Assert.Null(Registry.LocalMachine.OpenSubKey(Uninstall & "\pmtest"))
         Assert.NotNull(Registry.LocalMachine.OpenSubKey(Uninstall & "\pmkeep"))

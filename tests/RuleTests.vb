@@ -117,7 +117,7 @@ Public Class RuleTests
         Try
             Using frm As New frmBlackList
                 frm.Show()
-                Dim listed As ListViewItem() = frm.livImageFile.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.StartsWith("pm")).ToArray()
+                Dim listed As ListViewItem() = frm.lvwBlackList.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.StartsWith("pm")).ToArray()
                 Assert.Equal("pmshown", listed.Single().Text)
                 Assert.Equal("", listed.Single().SubItems(1).Text)
             End Using
@@ -150,7 +150,7 @@ Public Class RuleTests
                         Assert.Contains(caption, Answering(DialogResult.Yes, AddressOf button.PerformClick))
                         Assert.Single(list.CheckedItems)
                     End Sub
-                removeRefused(blackList.livImageFile, blackList.btnXRemove, "pmlocked", "Ошибка")
+                removeRefused(blackList.lvwBlackList, blackList.btnXRemove, "pmlocked", "Ошибка")
                 removeRefused(prevented.livImageFile, prevented.btnOK, "pmlocked.exe", "Information")
             End Using
         Finally
