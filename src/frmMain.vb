@@ -24,7 +24,7 @@ Public Class frmMain
 
     Private Sub TreeList1_FocusedNodeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TreeList1.FocusedNodeChanged
         Dim node As TreeListNode = TreeList1.FocusedNode
-        Dim path As String = node.GetValue(5) & ""
+        Dim path As String = node.GetValue("Path") & ""
         GetAllProcesses.SetPicImage(UserControl11.picProcess, path)
         Dim description As String = ""
         Try
@@ -34,12 +34,12 @@ Public Class frmMain
         UserControl11.lblDescription.Text = description & vbCrLf & clsSigner.GetSigner(path)
         UserControl11.livSerivces.Items.Clear()
         ' Each entry is "DisplayName;Description".
-        For Each service As String In Services.GetServiceByID(node.GetValue(1))
+        For Each service As String In Services.GetServiceByID(node.GetValue("PID"))
             Dim parts As String() = service.Split(New Char() {";"c}, 2)
             UserControl11.livSerivces.Items.Add(New ListViewItem(parts(0)) With {.ToolTipText = parts(1)})
         Next
-        UserControl21.lblProcessName.Text = node.GetValue(0)
-        UserControl21.lblCommandLine.Text = node.GetValue(6) & ""
+        UserControl21.lblProcessName.Text = node.GetValue("Name")
+        UserControl21.lblCommandLine.Text = node.GetValue("CommandLine") & ""
     End Sub
 
     Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
@@ -49,7 +49,7 @@ Public Class frmMain
     Private Sub mnuPriority_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRealTime.Click, mnuHigh.Click, mnuAboveNormal.Click, mnuNormal.Click, mnuBelowNormal.Click, mnuIdle.Click
         If TreeList1.FocusedNode Is Nothing Then Return
         ' The item's text is the label SetPriority takes.
-        GetAllProcesses.SetPriority(TreeList1.FocusedNode.GetValue(1), sender.Text)
+        GetAllProcesses.SetPriority(TreeList1.FocusedNode.GetValue("PID"), sender.Text)
         RefreshProcesses()
     End Sub
 
