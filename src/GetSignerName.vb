@@ -154,8 +154,7 @@ Public NotInheritable Class GetSignerName
                                 orgEndIndex = issuerName.Length
                             End If
 
-                            Dim organizationName As String = issuerName.Substring(orgStartIndex, orgEndIndex - orgStartIndex).Trim()
-                            Return organizationName
+                            Return issuerName.Substring(orgStartIndex, orgEndIndex - orgStartIndex).Trim()
                         End If
                     End If
 

@@ -262,16 +262,16 @@ Module Module1
                 Else
                     Return ""
                 End If
-                Dim strTempVar As String = strRundll.Split(",")(0)
-                strTempVar = Trim(strTempVar)
+                Dim strExePath As String = strRundll.Split(",")(0)
+                strExePath = Trim(strExePath)
                 ' A path that lost its drive letter gets the system drive back.
                 ' GetSystemRoot() returns "C:\", so (0) is "C".
-                If strTempVar.StartsWith(":\") Then
-                    strTempVar = GetSystemRoot()(0) & strTempVar
+                If strExePath.StartsWith(":\") Then
+                    strExePath = GetSystemRoot()(0) & strExePath
                 End If
                 ' rundll32 accepts a module name without an extension, so ".dll" is assumed.
-                If InStr(strTempVar, ".") = 0 Then strTempVar = strTempVar & ".dll"
-                Return strTempVar
+                If InStr(strExePath, ".") = 0 Then strExePath = strExePath & ".dll"
+                Return strExePath
             End If
         Catch ex As Exception
         End Try
