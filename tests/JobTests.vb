@@ -2,11 +2,11 @@ Imports DevExpress.XtraTreeList.Nodes
 Imports Microsoft.Win32
 
 ''' <summary>
-''' One test a job of shared/JOBS.md, through frmMain and the forms as the program joins them.
+''' One test for each feature, through frmMain and the forms as the program joins them.
 ''' </summary>
 Public Class JobTests
     <Fact>
-    Sub Job1_ProcessTree_ListsAChildUnderItsParent()
+    Sub ProcessTree_ListsAChildUnderItsParent()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
             frm.Show()
             Dim node As TreeListNode = FindNode(frm.TreeList1.Nodes, sleeper.Id)
@@ -20,7 +20,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job2_SelectingAProcess_FillsBothPanels()
+    Sub SelectingAProcess_FillsBothPanels()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
             WriteServiceTable("Demo" & vbTab & "Demo Service" & vbTab & "Runs the demo" & vbTab & sleeper.Id)
             frm.Show()
@@ -35,7 +35,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job3_SetPriority_ShowsTheNewLabelAfterRefresh()
+    Sub SetPriority_ShowsTheNewLabelAfterRefresh()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
             frm.Show()
             frm.TreeList1.FocusedNode = FindNode(frm.TreeList1.Nodes, sleeper.Id)
@@ -46,7 +46,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job4_KillList_EndsTheListedProcessesOnly()
+    Sub KillList_EndsTheListedProcessesOnly()
         Using kept As Process = StartSleeper(), ended As Process = StartSleeper(), frm As New frmMain
             frm.Show()
             For Each pid As Integer In {kept.Id, ended.Id}
@@ -68,7 +68,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job5_StopService_EndsItsProcessAndDropsTheRow()
+    Sub StopService_EndsItsProcessAndDropsTheRow()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
             Dim table As String = WriteServiceTable("Demo" & vbTab & "Demo Service" & vbTab & "" & vbTab & sleeper.Id)
             frm.Show()
@@ -83,7 +83,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job6_FindService_StartsServiceManagerWithTheName()
+    Sub FindService_StartsServiceManagerWithTheName()
         Dim log As String = UseStubLog()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
             WriteServiceTable("Demo" & vbTab & "Demo ""Service""" & vbTab & "" & vbTab & sleeper.Id)
@@ -97,7 +97,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job7_FindStartup_StartsStartupManagerWithTheCommandLine()
+    Sub FindStartup_StartsStartupManagerWithTheCommandLine()
         Dim log As String = UseStubLog()
         Using sleeper As Process = StartSleeper(), frm As New frmMain
             frm.Show()
@@ -109,7 +109,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job8_BlackList_GoesToTheFolderAndRemovesOnlyTheTickedEntry()
+    Sub BlackList_GoesToTheFolderAndRemovesOnlyTheTickedEntry()
         Dim log As String = UseStubLog()
         For Each name As String In {"pmtest", "pmkeep"}
             Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(Uninstall & "\" & name)
@@ -133,7 +133,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job9_PreventedProcesses_GoesToTheFolderAndCancelsTheCheckedEntry()
+    Sub PreventedProcesses_GoesToTheFolderAndCancelsTheCheckedEntry()
         Dim log As String = UseStubLog()
         Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(Ifeo & "\pmblocked.exe")
             key.SetValue("Debugger", "/bin/false")
@@ -153,14 +153,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job10_Signer_IsTheCommonNameOfTheEmbeddedSignature()
+    Sub Signer_IsTheCommonNameOfTheEmbeddedSignature()
         Dim signed As String = SignedCopy("/CN=PM Test Signer/O=PM Test")
         Assert.Equal("PM Test Signer", clsSigner.GetSigner(signed))
         Assert.Equal("", clsSigner.GetSigner(Path.Combine(Path.GetDirectoryName(signed), "unsigned.exe")))
     End Sub
 
     <Fact>
-    Sub Job11_Rundll32Row_ShowsTheHostedDllFoundInPath()
+    Sub Rundll32Row_ShowsTheHostedDllFoundInPath()
         Dim folder As String = NewFolder()
         File.WriteAllText(Path.Combine(folder, "pmtest.dll"), "")
         Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")

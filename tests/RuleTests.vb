@@ -2,7 +2,7 @@ Imports DevExpress.XtraTreeList.Nodes
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The rules, branches and error paths that the jobs rest on.
+''' The rules, branches and error paths that the features rest on.
 ''' </summary>
 Public Class RuleTests
 
